@@ -1,0 +1,3 @@
+Public Class frmMenu
+
+End Class
