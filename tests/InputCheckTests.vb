@@ -1,6 +1,3 @@
-Imports System.Windows.Forms
-Imports Xunit
-
 Public Class InputCheckTests
 
     Private Shared ReadOnly FieldChecks As New Dictionary(Of String, Func(Of String, String)) From {

@@ -1,7 +1,3 @@
-Imports System.Threading
-Imports System.Windows.Forms
-Imports Xunit
-
 ' The tests share the registry, the named mutex and Application.OpenForms.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -22,7 +18,7 @@ Friend Module MainRunner
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Miradex", False)
     End Sub
 
-    ''' <summary>A message box by its text, any other form by its name.</summary>
+    ''' <summary>A message box by its text, which Mono's message box keeps in msgbox_text; any other form by its name.</summary>
     Public Function Describe(ByVal f As Form) As String
         Dim text As Reflection.FieldInfo = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         If text Is Nothing Then Return f.Name

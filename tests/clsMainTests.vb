@@ -1,8 +1,3 @@
-Imports System.Threading
-Imports System.Windows.Forms
-Imports Microsoft.Win32
-Imports Xunit
-
 Public Class clsMainTests
 
     Private Const LicenseKey As String = "Software\Miradex\ProVariousReportCreator\License"
