@@ -38,9 +38,7 @@ Friend Module MainRunner
                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                     If f.Visible AndAlso Not handled.Contains(f) Then
                                         handled.Add(f)
-                                        SyncLock seen
-                                            seen.Add(Describe(f))
-                                        End SyncLock
+                                        seen.Add(Describe(f))
                                         f.BeginInvoke(Sub() onForm(f))
                                     End If
                                 Next
