@@ -34,21 +34,24 @@ Public Class clsMainTests
         End Using
     End Sub
 
+    ''' <summary>Whether btnSample was enabled when the licence screen opened.</summary>
+    Private trialEnabled As Boolean?
+
+    Private Sub CloseNotingTheTrialButton(ByVal f As Form)
+        If TypeOf f Is frmLicense Then trialEnabled = DirectCast(f, frmLicense).btnSample.Enabled
+        f.Close()
+    End Sub
+
     <Fact>
     Public Sub NoKeyShowsTheSplashThenTheLicenceScreenWithTheTrialButton()
         Dim keyHandler As Type = GetType(Registry).Assembly.GetType("Microsoft.Win32.KeyHandler")
         Dim splash As frmSplash = Nothing
-        Dim trialEnabled As Boolean = False
         Dim run As Task(Of List(Of String))
         ' Mono's registry takes this lock on each key lookup: while it is held here, Main waits at
         ' its licence check with the splash shown.
         Monitor.Enter(keyHandler)
         Try
-            run = Task.Run(Function() RunMain(
-                Sub(f)
-                    If TypeOf f Is frmLicense Then trialEnabled = DirectCast(f, frmLicense).btnSample.Enabled
-                    f.Close()
-                End Sub))
+            run = Task.Run(Function() RunMain(AddressOf CloseNotingTheTrialButton))
             Assert.True(SpinWait.SpinUntil(
                 Function()
                     splash = Application.OpenForms.OfType(Of frmSplash)().FirstOrDefault()
@@ -60,7 +63,7 @@ Public Class clsMainTests
         End Try
 
         Assert.Equal({"frmLicense"}, run.Result)
-        Assert.True(trialEnabled)
+        Assert.True(trialEnabled.Value)
         Assert.True(splash.IsDisposed)
     End Sub
 
@@ -112,16 +115,11 @@ Public Class clsMainTests
     <Fact>
     Public Sub TrialOverOpensTheLicenceScreenWithTheTrialButtonDisabled()
         WriteTrialStart(10)
-        Dim trialEnabled As Boolean = True
 
-        Dim seen As List(Of String) = RunMain(
-            Sub(f)
-                If TypeOf f Is frmLicense Then trialEnabled = DirectCast(f, frmLicense).btnSample.Enabled
-                f.Close()
-            End Sub)
+        Dim seen As List(Of String) = RunMain(AddressOf CloseNotingTheTrialButton)
 
         Assert.Equal({"MessageBox: 試用期間が経過しました。ライセンスを取得してください。", "frmLicense"}, seen)
-        Assert.False(trialEnabled)
+        Assert.False(trialEnabled.Value)
     End Sub
 
 End Class
