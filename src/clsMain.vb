@@ -76,6 +76,7 @@ Public Class clsMain
 
         End If
 
+        GC.KeepAlive(objMutex)
 
     End Sub
 
