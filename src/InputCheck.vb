@@ -15,17 +15,17 @@ Public Class InputCheck
 
             ' 入力されていない？
             If String.IsNullOrEmpty(value) Then
-                Return "ユーザーIDを入力して下さい。"
+                Return Message.USER_ID_ERR01
             End If
 
             ' ４桁以下である？
             If encoding.GetByteCount(value) < 4 Then
-                Return "ユーザーIDは4桁で入力して下さい。"
+                Return Message.USER_ID_ERR02
             End If
 
             ' 数値ではない？
             If System.Text.RegularExpressions.Regex.IsMatch(value, "^[0-9]+$") = False Then
-                Return "ユーザーIDは４桁の数値を入力してください。"
+                Return Message.USER_ID_ERR03
             End If
 
         Catch ex As Exception
@@ -47,12 +47,12 @@ Public Class InputCheck
 
             ' 入力されていない？
             If String.IsNullOrEmpty(value) Then
-                Return "パスワードを入力して下さい。"
+                Return Message.PASSWORD_ERR01
             End If
 
             ' ３橋以下である？
             If encoding.GetByteCount(value) < 3 Then
-                Return "パスワードは３文字以上です。"
+                Return Message.PASSWORD_ERR02
             End If
 
         Catch ex As Exception
@@ -74,17 +74,17 @@ Public Class InputCheck
 
             ' 入力されていない？
             If String.IsNullOrEmpty(value) Then
-                Return "処理年を入力してください。"
+                Return Message.YEAR_ERR01
             End If
 
             ' 数値ではない？
             If System.Text.RegularExpressions.Regex.IsMatch(value, "^[0-9]+$") = False Then
-                Return "処理年は数値を入力してください。"
+                Return Message.YEAR_ERR02
             End If
 
             ' ４桁以下である？
             If encoding.GetByteCount(value) < 4 Then
-                Return "処理年は西暦で入力してください。"
+                Return Message.YEAR_ERR03
             End If
 
         Catch ex As Exception
@@ -103,12 +103,12 @@ Public Class InputCheck
         Try
             ' 入力されていない？
             If String.IsNullOrEmpty(value) Then
-                Return "処理月を入力してください。"
+                Return Message.MONTH_ERR01
             End If
 
             ' 数値ではない？
             If System.Text.RegularExpressions.Regex.IsMatch(value, "^[0-9]+$") = False Then
-                Return "処理月は数値を入力してください。"
+                Return Message.MONTH_ERR02
             End If
 
         Catch ex As Exception
@@ -127,12 +127,12 @@ Public Class InputCheck
         Try
             ' 入力されていない？
             If String.IsNullOrEmpty(value) Then
-                Return "処理日を入力してください。"
+                Return Message.DAY_ERR01
             End If
 
             ' 数値ではない？
             If System.Text.RegularExpressions.Regex.IsMatch(value, "^[0-9]+$") = False Then
-                Return "処理日は数値を入力してください。"
+                Return Message.DAY_ERR02
             End If
 
         Catch ex As Exception
@@ -151,7 +151,7 @@ Public Class InputCheck
         Try
             ' 日付となっていない？
             If Not IsDate(CYear & "/" & CMonth & "/" & CDay) Then
-                Return "処理年月日の入力に誤りがあります。"
+                Return Message.YEARMONTHDAY_ERR01
             End If
 
         Catch ex As Exception
@@ -170,7 +170,7 @@ Public Class InputCheck
         Try
             ' 日付となっていない？
             If Not IsDate(CYear & "/" & CMonth & "/01") Then
-                Return "処理年月の入力に誤りがあります。"
+                Return Message.YEARMONTH_ERR01
             End If
 
         Catch ex As Exception
@@ -189,7 +189,7 @@ Public Class InputCheck
         Try
             ' コンボボックスが選択されていない？
             If CCombo.SelectedIndex < 1 Then
-                Return "を選択してください。"
+                Return Message.SELECT_ERR01
             End If
 
         Catch ex As Exception
@@ -209,7 +209,7 @@ Public Class InputCheck
             ' 数値ではない？
             If value <> String.Empty Then
                 If System.Text.RegularExpressions.Regex.IsMatch(value, "^[0-9]+$") = False Then
-                    Return "枚数は数値を入力してください。"
+                    Return Message.KSOUKATU_ERR01
                 End If
             End If
 
@@ -237,7 +237,7 @@ Public Class InputCheck
 
             ' 合計と一致していない？
             If int_new_n + int_old_n <> int_total_n Then
-                Return "合計枚数と一致していません。"
+                Return Message.KSOUKATU_ERR02
             End If
 
         Catch ex As Exception
