@@ -165,14 +165,14 @@ Public Class CommonUtil
     Public Shared Function ReJapaneseDate(ByVal InDate As String) As String
 
         Try
-            Dim jpCalink As System.Globalization.CultureInfo
+            Dim jpCulture As System.Globalization.CultureInfo
             ' The True flag lets the user's regional overrides apply.
-            jpCalink = New System.Globalization.CultureInfo("ja-JP", True)
+            jpCulture = New System.Globalization.CultureInfo("ja-JP", True)
             ' With JapaneseCalendar, "gg" reads the era name and "y" reads the year within that
             ' era, so 令和5年4月1日 gives 2023-04-01.
-            jpCalink.DateTimeFormat.Calendar = New System.Globalization.JapaneseCalendar()
+            jpCulture.DateTimeFormat.Calendar = New System.Globalization.JapaneseCalendar()
             Dim dat As DateTime
-            dat = DateTime.ParseExact(InDate, "ggy年M月d日", jpCalink)
+            dat = DateTime.ParseExact(InDate, "ggy年M月d日", jpCulture)
             ' The DateTime is turned into text by implicit conversion, so the layout follows the
             ' current culture, not a fixed pattern. Input that does not match the pattern gives
             ' String.Empty.
