@@ -302,7 +302,6 @@ Public Class InputCheck
 
         Dim c() As Char = strTarget.ToCharArray()
         Dim s As String = "アイウエオカキクケコサシスセソタチツテトナニヌネノハヒフヘホマミムメモヤユヨラリルレロワヲンァィゥェォッャュョヴガギグゲゴザジズゼゾダヂヅデドバビブベボパピプペポー－・"
-        Dim p() As Char = s.ToCharArray()
 
         Try
             For i As Integer = 0 To c.Length - 1
