@@ -50,7 +50,7 @@ Public Class InputCheck
                 Return Message.PASSWORD_ERR01
             End If
 
-            ' ３橋以下である？
+            ' ３桁以下である？
             If encoding.GetByteCount(value) < 3 Then
                 Return Message.PASSWORD_ERR02
             End If
